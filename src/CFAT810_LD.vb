@@ -80,7 +80,7 @@ Public Class CFAT810_LD
             tcpClient = New CTcpClient(m_DestIP, m_DestPort)
 
             'prepare send text
-            dispMsg = dispMsg + ControlChars.Stx + "SM/" + sMsg + ControlChars.Etx
+            dispMsg = dispMsg + Chr(TCP_STX) + "SM/" + sMsg + Chr(TCP_ETX)
             Dim sendBytes As [Byte]() = Encoding.ASCII.GetBytes(dispMsg)
 
             'send text

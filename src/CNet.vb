@@ -13,7 +13,7 @@ Public Class CNet
         Dim ReceivingIPEndPoint As IPEndPoint
         Dim SendingPortnum As Int32 = 8080
         Dim ReceivingPortnum As Int32 = 3128
-        broadcastIPAddr = IPAddress.Parse("192.168.0.194")
+        broadcastIPAddr = IPAddress.Parse(My.Settings.TestBroadcastIP)
         ReceivingIPEndPoint = New IPEndPoint(broadcastIPAddr, SendingPortnum)
         Dim SendingIPEndPoint As IPEndPoint = New IPEndPoint(broadcastIPAddr, ReceivingPortnum)
         Dim ReceivingSocket As UdpClient = New UdpClient(SendingIPEndPoint)

@@ -59,7 +59,7 @@ Public Class CTCPServer
 		End Set
 	End Property
 
-	Public Sub GetStreamData(ByVal sData As String)
+	Public Sub GetStreamData(ByRef sData As String)
 		sData = ""
 		If m_Reading = False Then
 			sData = m_sData

@@ -108,11 +108,11 @@ Public Class CUdpClient
 		Try
 			Dim sendBytes As [Byte]() = Encoding.ASCII.GetBytes(sData)
 
-			m_UdpClient.Client.SendTimeout = m_SendTimeout
-			m_UdpClient.Send(sendBytes, sendBytes.Length, RemoteEP)
-
 			m_RemoteEP.Address = RemoteEP.Address
 			m_RemoteEP.Port = RemoteEP.Port
+
+			m_UdpClient.Client.SendTimeout = m_SendTimeout
+			m_UdpClient.Send(sendBytes, sendBytes.Length, RemoteEP)
 
 			ret = CMsgInfo.SUCCESS
 		Catch ex As Exception
@@ -176,15 +176,15 @@ Public Class CUdpClient
 		m_iresult = CMsgInfo.SUCCESS
 		m_UdpClient.Client.ReceiveTimeout = m_ReceiveTimeOut
 
-		sRIP = m_RemoteEP.Address.ToString
-		sRPort = m_RemoteEP.Port.ToString
-		If (String.Compare(sRIP, "255.255.255.255") = 0) Then
-			bBroadcast = True
-		End If
-
 		Try
 			Dim tRemoteEP As IPEndPoint = New IPEndPoint(m_RemoteEP.Address, m_RemoteEP.Port)
 			Dim receiveBytes As [Byte]() = m_UdpClient.Receive(tRemoteEP)
+
+			sRIP = m_RemoteEP.Address.ToString
+			sRPort = m_RemoteEP.Port.ToString
+			If (String.Compare(sRIP, "255.255.255.255") = 0) Then
+				bBroadcast = True
+			End If
 
 			retIP = tRemoteEP.Address.ToString
 			retPort = tRemoteEP.Port.ToString
