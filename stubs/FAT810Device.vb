@@ -189,20 +189,15 @@ Public Class FAT810Device
         Dim sBody As String = Encoding.GetEncoding(437).GetString(request, 1, request.Length - 2)
         Console.WriteLine(m_sIP & " TCP: " & sBody)
 
-        If sBody = "C" Then
-            LCD = ""
-        ElseIf sBody.StartsWith("SM/") Then
-            LCD = sBody.Substring(3)
+        If sBody = "C" OrElse sBody.StartsWith("SM/") Then
+            LCD = If(sBody = "C", "", sBody.Substring(3))
+            Console.WriteLine(m_sIP & " LCD: " & LCD)
         ElseIf sBody.StartsWith("B/") Then
             Beep = sBody.Substring(2)
             Console.WriteLine(m_sIP & " beeps: " & Beep)
-            Return ACK
-        ElseIf sBody = "T" Then
-            Return ACK
-        Else
+        ElseIf sBody <> "T" Then
             Return NAK
         End If
-        Console.WriteLine(m_sIP & " LCD: " & LCD)
         Return ACK
     End Function
 

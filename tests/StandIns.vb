@@ -1,5 +1,3 @@
-Imports FAT810Device
-
 ' Every UDP call of the program binds the same local port 65535, so no two tests may run at once.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
