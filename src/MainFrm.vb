@@ -219,7 +219,7 @@ Public Class MainFrm
 
     Private Sub dgvFat810Dev_CellClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvFat810Dev.CellClick
         ' RowIndex is -1 for a header click.
-        If dgvFat810Dev.RowCount > 1 AndAlso e.RowIndex >= 0 Then
+        If dgvFat810Dev.RowCount > 0 AndAlso e.RowIndex >= 0 Then
             Init_FrmCtrlObj()
             txtFAT810IP.Text = dgvFat810Dev(0, e.RowIndex).Value
             txtFAT810Port.Text = dgvFat810Dev(1, e.RowIndex).Value
@@ -248,9 +248,16 @@ Public Class MainFrm
 
     Private Sub btLCDSend_Click(sender As System.Object, e As System.EventArgs) Handles btLCDSend.Click
 
-        Dim LCD_fat810 As New CFAT810_LD(txtFAT810IP.Text, txtFAT810Port.Text)
+        Dim LCD_fat810 As CFAT810_LD = Nothing
         Dim ErrCode As Integer = 0
         Dim strDisplay As String = ""
+
+        Try
+            LCD_fat810 = New CFAT810_LD(txtFAT810IP.Text, txtFAT810Port.Text)
+        Catch ex As Exception
+            MsgBox("The FAT8xx's IP or Port value is error!!", MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly)
+            Exit Sub
+        End Try
 
         Cursor.Current = Cursors.WaitCursor
 
@@ -266,9 +273,16 @@ Public Class MainFrm
     End Sub
 
     Private Sub btnclear_Click(sender As System.Object, e As System.EventArgs) Handles btnclear.Click
-        Dim LCD_fat810 As New CFAT810_LD(txtFAT810IP.Text, txtFAT810Port.Text)
+        Dim LCD_fat810 As CFAT810_LD = Nothing
         Dim ErrCode As Integer = 0
         Dim strDisplay As String = ""
+
+        Try
+            LCD_fat810 = New CFAT810_LD(txtFAT810IP.Text, txtFAT810Port.Text)
+        Catch ex As Exception
+            MsgBox("The FAT8xx's IP or Port value is error!!", MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly)
+            Exit Sub
+        End Try
 
         Cursor.Current = Cursors.WaitCursor
 

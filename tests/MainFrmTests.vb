@@ -33,15 +33,15 @@ Public Class MainFrmTests
 
     <Fact>
     Public Sub RowClick_FillsTheBoxes_WhichTurnWhite()
+        m_Second.Stop()
         Using frm As New MainFrm
             frm.Show()
-            Dim row As Integer = If(CStr(frm.dgvFat810Dev(0, 0).Value) = "127.0.0.3", 0, 1)
 
             GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance) _
-                .Invoke(frm.dgvFat810Dev, {New DataGridViewCellEventArgs(2, row)})
+                .Invoke(frm.dgvFat810Dev, {New DataGridViewCellEventArgs(2, 0)})
 
-            Assert.Equal("127.0.0.3", frm.txtFAT810IP.Text)
-            Assert.Equal("1002", frm.txtFAT810Port.Text)
+            Assert.Equal("127.0.0.2", frm.txtFAT810IP.Text)
+            Assert.Equal("1001", frm.txtFAT810Port.Text)
             Assert.Equal(Color.White, frm.txtFAT810IP.BackColor)
             Assert.Equal(Color.White, frm.txtFAT810Port.BackColor)
         End Using
