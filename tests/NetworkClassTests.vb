@@ -38,7 +38,7 @@ Public Class NetworkClassTests
     Public Sub TestBroadcast_ReachesItsOwnSocket()
         Dim output As New StringWriter
         Dim oldOut As TextWriter = Console.Out
-        FAT810_App.My.MySettings.Default.TestBroadcastIP = "127.0.0.1"
+        FAT810_App.My.MySettings.Default("TestBroadcastIP") = "127.0.0.1"
         Console.SetOut(output)
         Try
             Assert.True(Threading.Tasks.Task.Run(AddressOf CNet.TestBroadcast).Wait(5000))
