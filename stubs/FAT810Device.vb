@@ -13,6 +13,7 @@ Public Class FAT810Device
     Private Const ETX As Byte = &H3
     Private Const ACK As Byte = &H6
     Private Const NAK As Byte = &H15
+    Private Shared ReadOnly CP437 As Encoding = Encoding.GetEncoding(437)
 
     Private m_sIP As String
     Private m_iTcpPort As Integer
@@ -186,7 +187,7 @@ Public Class FAT810Device
         If request.Length < 2 OrElse request(0) <> STX Then
             Return NAK
         End If
-        Dim sBody As String = Encoding.GetEncoding(437).GetString(request, 1, request.Length - 2)
+        Dim sBody As String = CP437.GetString(request, 1, request.Length - 2)
         Console.WriteLine(m_sIP & " TCP: " & sBody)
 
         If sBody = "C" OrElse sBody.StartsWith("SM/") Then
