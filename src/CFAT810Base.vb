@@ -46,9 +46,9 @@ Public Class CFAT810Base
 
 				iRLen = udpObj.ReceiveDataLen()
 				If (iRLen = iPreLen) Then
-					iPreLen = iRLen
 					iTimeOut = iTimeOut - 1
 				Else
+					iPreLen = iRLen
 					iTimeOut = iCount
 				End If
 

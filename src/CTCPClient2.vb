@@ -14,6 +14,7 @@ Public Class CTCPClient2
     Private m_DataStream As NetworkStream = Nothing
     Private m_tcpClient As TcpClient = Nothing
     Private m_sReceiveData As String = ""
+    Private m_ReceiveLock As New Object
     Private m_sSendData As String = ""
 
     Private m_trSend As Thread = Nothing
@@ -48,7 +49,8 @@ Public Class CTCPClient2
     End Property
 
     ''' <summary>
-    ''' 100 after a normal loop pass or a normal stop, -100 after a loop error.
+    ''' 100 after a normal loop pass or a normal stop, -100 after a loop error or once the server has
+    ''' closed the connection.
     ''' </summary>
     Public ReadOnly Property getResult()
         Get
@@ -84,8 +86,10 @@ Public Class CTCPClient2
         Get
             Dim sReceive As String = ""
 
-            sReceive = m_sReceiveData
-            m_sReceiveData = ""
+            SyncLock m_ReceiveLock
+                sReceive = m_sReceiveData
+                m_sReceiveData = ""
+            End SyncLock
 
             Return sReceive
         End Get
@@ -103,7 +107,7 @@ Public Class CTCPClient2
         Dim bIsTimeOut As Boolean
 
         'check the input aggs
-        If (sServIP.Length <= 0 And sServPort.Length <= 0) Then
+        If (sServIP.Length <= 0 Or sServPort.Length <= 0) Then
             Throw New ArgumentException("the IP or Port is NULL!")
         End If
 
@@ -127,6 +131,7 @@ Public Class CTCPClient2
             If (bIsTimeOut) Then
 
                 If Not m_bConnectSuccess Then
+                    m_tcpClient.Close()
                     Throw m_SocketException
                 End If
 
@@ -228,11 +233,17 @@ Public Class CTCPClient2
                     ' New Byte(n) has n + 1 elements, and Read fills at most n.
                     baInMessage = New Byte(m_tcpClient.ReceiveBufferSize) {}
                     ibytelen = m_DataStream.Read(baInMessage, 0, m_tcpClient.ReceiveBufferSize)
+                    ' Read gives 0 once the server has closed the connection, which ends the loop as an error.
+                    If ibytelen = 0 Then
+                        Throw New IO.EndOfStreamException("The server closed the connection.")
+                    End If
                     sMsg = Encoding.GetEncoding(437).GetString(baInMessage)
                     'Receive string
                     sMsg = sMsg.Substring(0, ibytelen)
 
-                    m_sReceiveData = m_sReceiveData + sMsg
+                    SyncLock m_ReceiveLock
+                        m_sReceiveData = m_sReceiveData + sMsg
+                    End SyncLock
 
                 End If
 
@@ -260,11 +271,12 @@ Public Class CTCPClient2
             Try
                 'In As message mode is not now ,only out.
                 If (m_sSendData.Length > 0 AndAlso m_DataStream.CanWrite = True) Then
-                    Dim baOutMessage As Byte() = Encoding.GetEncoding(437).GetBytes(m_sSendData)
+                    Dim sSend As String = m_sSendData
+                    Dim baOutMessage As Byte() = Encoding.GetEncoding(437).GetBytes(sSend)
 
                     m_DataStream.Write(baOutMessage, 0, baOutMessage.Length)
-                    ' Cleared after Write so the same text is not sent twice.
-                    m_sSendData = ""
+                    ' Cleared after Write so the same text is not sent twice; text set during the Write stays to be sent.
+                    Interlocked.CompareExchange(m_sSendData, "", sSend)
                 End If
                 m_iresult = 100
                 

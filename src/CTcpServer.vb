@@ -77,21 +77,26 @@ Public Class CTCPServer
 
 				'Listen for a new connection
 				client = m_servListener.AcceptTcpClient()
-				'Read the stream from the connection
-				Dim netStream As NetworkStream = client.GetStream()
+				Try
+					'Read the stream from the connection
+					Dim netStream As NetworkStream = client.GetStream()
 
-				m_sData = Nothing
-				numberOfBytesRead = netStream.Read(sendBytes, 0, sendBytes.Length)
-
-				While numberOfBytesRead <> 0
-					m_Reading = True
-					m_sData = m_sData + Encoding.ASCII.GetString(sendBytes, 0, numberOfBytesRead)
+					m_sData = Nothing
 					numberOfBytesRead = netStream.Read(sendBytes, 0, sendBytes.Length)
-				End While
-				m_Reading = False
 
-				' Close connection
-				client.Close()
+					While numberOfBytesRead <> 0
+						m_Reading = True
+						m_sData = m_sData + Encoding.ASCII.GetString(sendBytes, 0, numberOfBytesRead)
+						numberOfBytesRead = netStream.Read(sendBytes, 0, sendBytes.Length)
+					End While
+				Catch ex As IO.IOException
+					' A reset or failed read ends this connection only; the server goes on listening.
+				Finally
+					m_Reading = False
+
+					' Close connection
+					client.Close()
+				End Try
 			End While
 
 		Catch ex As Exception
@@ -130,6 +135,9 @@ Public Class CTCPServer
 	Public Function ServerStop() As Integer
 		m_servListener.Stop()
 		m_ListenThread.Abort()
+		' ServerStart starts a new listener and thread only where these are Nothing.
+		m_servListener = Nothing
+		m_ListenThread = Nothing
 
 
 	End Function

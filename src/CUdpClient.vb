@@ -10,6 +10,7 @@ Public Class CUdpClient
 	Private m_UdpClient As UdpClient = Nothing
 	Private m_iresult As Integer = 0
 	Private m_sData As String = ""
+	Private m_DataLock As New Object
 
 	Private m_bReceiveEnd As Boolean = True
 	Private m_DefaultTimeOut As Integer = 100
@@ -55,8 +56,10 @@ Public Class CUdpClient
 	Public ReadOnly Property GetReceiveData() As String
 		Get
 			Dim sReceiveData As String = ""
-			sReceiveData = m_sData
-			m_sData = ""
+			SyncLock m_DataLock
+				sReceiveData = m_sData
+				m_sData = ""
+			End SyncLock
 			Return sReceiveData
 		End Get
 	End Property
@@ -193,19 +196,23 @@ Public Class CUdpClient
 				Exit Sub
 			End If
 
-			If bBroadcast Then
-				m_sData = m_sData + rData + "/" + retIP + vbCrLf
-			Else
-				If (String.Compare(retIP, sRIP) = 0) Then
-					m_sData = m_sData + rData
-					m_bReceiveEnd = True
+			SyncLock m_DataLock
+				If bBroadcast Then
+					m_sData = m_sData + rData + "/" + retIP + vbCrLf
+				Else
+					If (String.Compare(retIP, sRIP) = 0) Then
+						m_sData = m_sData + rData
+						m_bReceiveEnd = True
+					End If
 				End If
-			End If
+			End SyncLock
 
 			rData = ""
 			retIP = ""
 			retPort = ""
 
+		Catch ex As SocketException When ex.SocketErrorCode = SocketError.TimedOut
+			' No datagram within the receive timeout: keep listening; GetResult_UDP decides when to stop waiting.
 		Catch ex As Exception
 			m_bReceiveEnd = True
 			m_iresult = CMsgInfo.ERR_OCCUR_EXCEPTION

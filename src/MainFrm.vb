@@ -142,6 +142,7 @@ Public Class MainFrm
             ErrCode = FAT810devNC.C_AssignIP(SetDlg.MacAddress, SetDlg.NewIP, "")
             strDisplay = "Assign IP: " + CFAT810Base.GetMsg(ErrCode)
         End If
+        SetDlg.Dispose()
 
         DisplayMsg(strDisplay)
 
@@ -176,6 +177,7 @@ Public Class MainFrm
 
             End If
         End If
+        SetDlg.Dispose()
 
         DisplayMsg(strDisplay)
 
@@ -200,6 +202,7 @@ Public Class MainFrm
             ErrCode = FAT810devNC.TestTcpConnect(SetDlg.NewIP, Str(SetDlg.NewPort))
             strDisplay = "Test TCP:" + CFAT810Base.GetMsg(ErrCode)
         End If
+        SetDlg.Dispose()
 
         DisplayMsg(strDisplay)
 
@@ -236,6 +239,7 @@ Public Class MainFrm
             sendAsciiFrm = New SendAsciiCodeFrm(txtFAT810IP.Text, txtFAT810Port.Text)
 
             sendAsciiFrm.ShowDialog()
+            sendAsciiFrm.Dispose()
 
         Catch ex As Exception
 

@@ -11,6 +11,8 @@ Public Class SendAsciiCodeFrm
 
     Dim m_sIP As String = ""
     Dim m_sPort As String = ""
+    ' The system the code list is written in; the form starts in Decimal.
+    Dim m_sNumSystem As String = "Decimal"
 
     ''' <summary>
     ''' Either value being empty throws ArgumentException; a Nothing argument fails on .Length
@@ -300,8 +302,11 @@ Public Class SendAsciiCodeFrm
         Dim sTarNumSystem As String = ""
         sTarNumSystem = cbView.Text
         ' cbView.Text already holds the new system, so the text box is converted from the old one
-        ' before the buttons are relabeled.
-        txtSendBinaryCodes.Text = NumberSystemTransfer(sTarNumSystem, txtSendBinaryCodes.Text)
+        ' before the buttons are relabeled; picking the system already in use converts nothing.
+        If sTarNumSystem <> m_sNumSystem Then
+            txtSendBinaryCodes.Text = NumberSystemTransfer(sTarNumSystem, txtSendBinaryCodes.Text)
+        End If
+        m_sNumSystem = sTarNumSystem
         UpdateBtnCodesText(sTarNumSystem)
     End Sub
 
@@ -335,7 +340,14 @@ Public Class SendAsciiCodeFrm
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
         ' sTranStr starts empty because NumbersTransAscii appends to it.
-        NumbersTransAscii(cbView.Text, Me.txtSendBinaryCodes.Text, sTranStr)
+        Try
+            NumbersTransAscii(cbView.Text, Me.txtSendBinaryCodes.Text, sTranStr)
+        Catch ex As OverflowException
+            ' A code outside 0-255 is no byte, so nothing is sent.
+            labMsg.Text = "Result:" & CFAT810Base.GetMsg(CFAT810Base.EM_ERR_INVALID_COMMAND)
+            System.Windows.Forms.Cursor.Current = Cursors.Default
+            Exit Sub
+        End Try
         labMsg.Text = ""
 
         fatLd = New CFAT810_LD(m_sIP, m_sPort)

@@ -15,7 +15,7 @@ Public Class SettingIPPort
     ''' </summary>
     Private m_iNewPort As Integer = -1
 
-    Public ReadOnly Property IsSet() As String
+    Public ReadOnly Property IsSet() As Boolean
         Get
             Return m_IsSet
         End Get

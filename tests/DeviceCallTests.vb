@@ -14,7 +14,7 @@ Public Class DeviceCallTests
             dlg.txtIP4.Text = "9"
             dlg.btnSetIPandPort.PerformClick()
 
-            Assert.Equal("True", dlg.IsSet)
+            Assert.True(dlg.IsSet)
             Assert.Equal(CFAT810Base.EM_SUCCESS, nc.C_AssignIP(dlg.MacAddress, dlg.NewIP, ""))
         End Using
 
@@ -35,6 +35,14 @@ Public Class DeviceCallTests
         Assert.Equal(CFAT810Base.EM_SUCCESS, New CFAT810_NC().GetResult_UDP(udp, sReply))
         udp.UdpClientClose()
         Assert.Equal("A1001", sReply)
+
+        ' A wait past the 100 ms receive timeout still gets the reply.
+        udp = New CUdpClient(65535)
+        Threading.Thread.Sleep(300)
+        udp.SendData("GPN", "127.0.0.3", 65535)
+        Assert.Equal(CFAT810Base.EM_SUCCESS, New CFAT810_NC().GetResult_UDP(udp, sReply))
+        udp.UdpClientClose()
+        Assert.Equal("A1002", sReply)
     End Sub
 
     <Fact>

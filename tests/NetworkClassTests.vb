@@ -13,25 +13,37 @@ Public Class NetworkClassTests
         listener.Stop()
     End Function
 
+    ' Sends sText to the server, then returns what GetStreamData hands over once it holds sText.
+    Private Shared Function SendToServer(ByVal server As CTCPServer, ByVal sText As String) As String
+        Dim sData As String = ""
+        Using client As New TcpClient("127.0.0.1", server.ListenPortNumber)
+            client.GetStream().Write(Encoding.ASCII.GetBytes(sText), 0, sText.Length)
+        End Using
+        For i As Integer = 1 To 100
+            server.GetStreamData(sData)
+            If sData = sText Then Exit For
+            Thread.Sleep(20)
+        Next
+        Return sData
+    End Function
+
     <Fact>
     Public Sub TCPServer_HandsOverWhatAClientSent()
         Dim server As New CTCPServer
-        Dim sData As String = ""
         server.IP_Address = "127.0.0.1"
         server.ListenPortNumber = FreePort()
         Assert.Equal(CMsgInfo.SUCCESS, server.ServerStart())
 
-        Using client As New TcpClient("127.0.0.1", server.ListenPortNumber)
-            client.GetStream().Write(Encoding.ASCII.GetBytes("hello"), 0, 5)
-        End Using
-        For i As Integer = 1 To 100
-            server.GetStreamData(sData)
-            If sData = "hello" Then Exit For
-            Thread.Sleep(20)
-        Next
+        ' A client that resets its connection leaves the server listening.
+        Dim reset As New TcpClient("127.0.0.1", server.ListenPortNumber)
+        reset.Client.LingerState = New LingerOption(True, 0)
+        reset.Client.Close()
+        Assert.Equal("hello", SendToServer(server, "hello"))
         server.ServerStop()
 
-        Assert.Equal("hello", sData)
+        Assert.Equal(CMsgInfo.SUCCESS, server.ServerStart())
+        Assert.Equal("again", SendToServer(server, "again"))
+        server.ServerStop()
     End Sub
 
     <Fact>
@@ -70,6 +82,18 @@ Public Class NetworkClassTests
             tcp.SendData = Chr(2) & "C" & Chr(3)
             Thread.Sleep(100)
             Assert.Equal(Chr(2) & "C" & Chr(3), tcp.SendData)
+
+            ' Once the server closes the connection, both loops end and nothing more is sent.
+            Dim listener As New TcpListener(IPAddress.Loopback, 0)
+            listener.Start()
+            tcp = New CTCPClient2("127.0.0.1", CType(listener.LocalEndpoint, IPEndPoint).Port.ToString())
+            listener.AcceptTcpClient().Close()
+            listener.Stop()
+            Thread.Sleep(100)
+            tcp.SendData = "X"
+            Thread.Sleep(100)
+            Assert.Equal("X", tcp.SendData)
+            tcp.CloseConnect()
         End Sub
     End Class
 End Class

@@ -13,6 +13,10 @@ Public Class SendAsciiCodeFrmTests
             ClickCode(frm, "65")
             ClickCode(frm, "255")
             Assert.Equal("65,255", frm.txtSendBinaryCodes.Text)
+            ' Picking Decimal from the list while in Decimal converts nothing.
+            GetType(ComboBox).GetMethod("OnSelectedIndexChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                .Invoke(frm.cbView, {EventArgs.Empty})
+            Assert.Equal("65,255", frm.txtSendBinaryCodes.Text)
 
             frm.cbView.SelectedIndex = 1
             Assert.Equal("41,FF", frm.txtSendBinaryCodes.Text)
@@ -58,6 +62,11 @@ Public Class SendAsciiCodeFrmTests
                 frm.btnClear.PerformClick()
                 Assert.Equal("", m_First.LCD)
                 Assert.Equal("", frm.txtSendBinaryCodes.Text)
+
+                frm.txtSendBinaryCodes.Text = "72,300"
+                frm.btnLCDMsgSend.PerformClick()
+                Assert.Equal("Result: ERR_INVALID_COMMAND!", frm.labMsg.Text)
+                Assert.Equal("", m_First.LCD)
             End Using
         End Sub
     End Class
