@@ -25,7 +25,6 @@ Public Class CFAT810Base
 	''' <param name="ref_sData">save of received data</param>
 	Public Function GetResult_UDP(ByVal udpObj As CUdpClient, ByRef ref_sData As String) As Integer
 		Dim Result As Integer = EM_SUCCESS
-		Dim iSleep As Integer = 1
 		Dim iCount As Integer = 10
 		Dim iTimeOut As Integer = iCount
 		Dim iRLen As Integer = 0

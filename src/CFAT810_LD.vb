@@ -39,8 +39,6 @@ Public Class CFAT810_LD
 
     Public Function C_ClearDisplay() As Integer
         Dim sRBuf() As Byte
-        Dim sSBuf_str As String = ""
-        Dim SndLen As Integer = 0
         Dim ret As Integer = 0
 
 

@@ -150,7 +150,6 @@ Public Class CFAT810_NC
 		Dim ret As Integer = EM_SUCCESS
 		Dim tcpClient As CTcpClient = Nothing
 		Dim sCommand() As Byte = {&H2, &H54, &H3}
-		Dim iIndex As Integer = 0
 
 		Try
 

@@ -8,9 +8,7 @@ Public Class CTcpClient
 	Private m_TcpClient As TcpClient = Nothing
 
 	Public Sub New(ByVal sIP As String, ByVal iPort As Integer)
-		Dim IP_Len As Integer = 0
-		IP_Len = sIP.Length
-		If Not (IP_Len > 0 And iPort >= 0) Then
+		If Not (sIP.Length > 0 And iPort >= 0) Then
 			Throw New ArgumentException()
 		End If
 
@@ -47,7 +45,6 @@ Public Class CTcpClient
 		Dim ReceLen As Integer = 0
 		Dim ntkStream As NetworkStream = Nothing
 		Dim RBuf() As Byte
-		Dim ReceiveBufferSize As Integer = 0
 
 		If m_TcpClient Is Nothing Then
 			ret = CMsgInfo.ERR_FAILED

@@ -2,14 +2,12 @@ Module CommonLib
 
 	Public Sub GetToken(ByVal sTokenStr As String, ByVal sdivide As String, ByRef TokenAry() As String)
 		Dim iDvideLen As Integer = 0
-		Dim sBuffer As String = ""
 		Dim sTokenStr_Dvide As String = ""
 		Dim iTokenLen As Integer = 0
 		Dim Start_Token As Integer = 0
 		Dim Start_Token_Len As Integer = 0
 		Dim Dvide_index_Start As Integer = 0
 		Dim Tokens_index As Integer = 0
-		Dim Tokens_len As Integer = 0
 		Dim i As Integer = 1
 
 		ReDim TokenAry(0)

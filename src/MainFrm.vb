@@ -3,7 +3,6 @@ Public Class MainFrm
 
         Dim CurMsg As String = ""
         Dim Seperator As String = ""
-        Dim fat810 As CFAT810_NC = New CFAT810_NC
 
         ' An empty message is ignored, so a cancelled dialog prints nothing.
         If InsertMsg.Length <= 0 Then

@@ -128,7 +128,6 @@ Public Class SendAsciiCodeFrm
     ''' the Byte assignment throw. In Decimal mode, "65,66" gives "AB".
     ''' </summary>
     Public Sub NumbersTransAscii(ByVal sNumSystem As String, ByVal sTranStr As String, ByRef sAscStr As String)
-        Dim sCode As String = ""
         Dim sTemp As String = ""
         Dim iLenth As Integer = 0
         Dim iEndNO As Integer = 0
@@ -156,7 +155,6 @@ Public Class SendAsciiCodeFrm
             iCodeLen = iEndNO - 1 - iStartNO + 1
             If iCodeLen > 0 Then
                 sTemp = sTranStr.Substring(iStartNO, iCodeLen)
-                If sCode.Length > 0 Then sCode &= ","
                 Select Case sNumSystem
                     Case "Decimal"
                         AsciiCode(0) = Val(sTemp)
@@ -287,7 +285,6 @@ Public Class SendAsciiCodeFrm
 
     Private Sub BtnCodes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim btnTemp As Button
-        Dim AsciiCode() As Byte = New Byte(0) {}
         Dim iLenth As Integer = 0
 
         btnTemp = sender
@@ -313,7 +310,6 @@ Public Class SendAsciiCodeFrm
     Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click
         Dim fatLd As CFAT810_LD = Nothing
         Dim iRet As Integer = 0
-        Dim sTranStr As String = ""
 
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 

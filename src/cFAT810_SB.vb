@@ -50,9 +50,7 @@ Public Class CFAT810_SB
         Dim MsgOut As String
         Dim MsgOut_b() As Byte
         Dim nBytes As Integer = 0
-        Dim nRetVal As Integer = 0
 
-        nRetVal = 0
         ' Frame is STX, "B/", pattern, ETX; pattern "12" gives six bytes.
         MsgOut = Chr(2) & "B/" & sPatt & Chr(3)
         Try
