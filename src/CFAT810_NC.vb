@@ -84,7 +84,7 @@ Public Class CFAT810_NC
 			sSndMsg = "SPN" + "/" + sPort
 
 			'Send the set port command.
-			udpClient.SendData(sSndMsg, sIP, CInt(UShort.MaxValue))
+			udpClient.SendData(sSndMsg, sIP, UShort.MaxValue)
 
 			'Wait for the reply.
 			iResult = GetResult_UDP(udpClient, sRetMsg)
@@ -122,7 +122,7 @@ Public Class CFAT810_NC
 			sSndMsg = "GPN"
 
 			'Send the get port command.
-			udpClient.SendData(sSndMsg, sIP, CInt(UShort.MaxValue))
+			udpClient.SendData(sSndMsg, sIP, UShort.MaxValue)
 
 			'Wait for the reply.
 			iResult = GetResult_UDP(udpClient, sRetMsg)
