@@ -38,7 +38,7 @@ Public Class CFAT810_ExtendedCableIO
             UDPClient.UdpClientClose()
 
         Catch ex As Exception
-            S_IOState = -3
+            S_IOState = EM_ERR_COMMAND_EXECUTION_FAILED
         End Try
 
     End Function
@@ -74,7 +74,7 @@ Public Class CFAT810_ExtendedCableIO
             UDPClient.UdpClientClose()
 
         Catch ex As Exception
-            G_IOState = -3
+            G_IOState = EM_ERR_COMMAND_EXECUTION_FAILED
         End Try
 
     End Function

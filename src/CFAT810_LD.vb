@@ -43,7 +43,7 @@ Public Class CFAT810_LD
 
 
         Dim tcpClient As CTcpClient = Nothing ' Declare a TCP client class.
-        Dim sendBytes() As Byte = {&H2, &H43, &H3} 'CLS command ---> STX 'C' ETX (02 43 03)
+        Dim sendBytes() As Byte = {TCP_STX, &H43, TCP_ETX} 'CLS command ---> STX 'C' ETX (02 43 03)
         ReDim sRBuf(0)
 
         Try
@@ -126,7 +126,7 @@ Public Class CFAT810_LD
             ReDim sendData(Total_Len - 1)
 
             'Add STX
-            sendData(0) = &H2
+            sendData(0) = TCP_STX
 
             'Add dispMsg_Command
             iIndex = 1
@@ -139,7 +139,7 @@ Public Class CFAT810_LD
             Array.Copy(bSendData, 0, sendData, iIndex, iCommand_Len)
 
             'Add ETX
-            sendData(Total_Len - 1) = &H3
+            sendData(Total_Len - 1) = TCP_ETX
 
             'send text
             tcpClient.SendData(sendData, sRBuf)

@@ -149,7 +149,7 @@ Public Class CFAT810_NC
 	Public Function TestTcpConnect(ByVal sDesIP As String, ByVal sDesPort As String) As Integer
 		Dim ret As Integer = EM_SUCCESS
 		Dim tcpClient As CTcpClient = Nothing
-		Dim sCommand() As Byte = {&H2, &H54, &H3}
+		Dim sCommand() As Byte = {TCP_STX, &H54, TCP_ETX}
 
 		Try
 

@@ -247,7 +247,7 @@ Public Class CTCPClient2
 
                 End If
 
-                m_iresult = 100
+                m_iresult = CMsgInfo.SUCCESS
                
             Catch _exception As Exception
                 ProcessException(_exception)
@@ -278,7 +278,7 @@ Public Class CTCPClient2
                     ' Cleared after Write so the same text is not sent twice; text set during the Write stays to be sent.
                     Interlocked.CompareExchange(m_sSendData, "", sSend)
                 End If
-                m_iresult = 100
+                m_iresult = CMsgInfo.SUCCESS
                 
             Catch _exception As Exception
                 ProcessException(_exception)
@@ -302,7 +302,7 @@ Public Class CTCPClient2
             If Not m_bActive Then
                 'change the thread abort mode
 
-                m_iresult = 100
+                m_iresult = CMsgInfo.SUCCESS
 
             End If
         Else
@@ -310,7 +310,7 @@ Public Class CTCPClient2
 
             m_bActive = False
             ' Both loops test m_bActive, so an error in one stops the other.
-            m_iresult = -100
+            m_iresult = CMsgInfo.ERR_FAILED
         End If
 
     End Sub

@@ -52,7 +52,7 @@ Public Class CFAT810_SB
         Dim nBytes As Integer = 0
 
         ' Frame is STX, "B/", pattern, ETX; pattern "12" gives six bytes.
-        MsgOut = Chr(2) & "B/" & sPatt & Chr(3)
+        MsgOut = Chr(TCP_STX) & "B/" & sPatt & Chr(TCP_ETX)
         Try
             ' ASCII encoding turns any non-ASCII character in the pattern into '?'.
             MsgOut_b = System.Text.Encoding.ASCII.GetBytes(MsgOut)
@@ -63,7 +63,7 @@ Public Class CFAT810_SB
             TcpClient.TcpClientClose()
         Catch ex As Exception
             ' Every failure, including a bad port or a failed connection, returns -3.
-            nBytes = -3
+            nBytes = EM_ERR_COMMAND_EXECUTION_FAILED
         End Try
 
         Return nBytes
