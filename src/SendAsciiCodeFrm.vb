@@ -166,7 +166,7 @@ Public Class SendAsciiCodeFrm
 
                 ' btnLCDMsgSend_Click encodes this back with the same single-byte code page, one
                 ' byte per character.
-                sAscStr &= System.Text.ASCIIEncoding.GetEncoding(437).GetString(AsciiCode)
+                sAscStr &= Encoding.GetEncoding(437).GetString(AsciiCode)
 
             End If
             iStartNO = iEndNO + 1
@@ -347,7 +347,7 @@ Public Class SendAsciiCodeFrm
         labMsg.Text = ""
 
         fatLd = New CFAT810_LD(m_sIP, m_sPort)
-        DispMsg = System.Text.ASCIIEncoding.GetEncoding(437).GetBytes(sTranStr)
+        DispMsg = Encoding.GetEncoding(437).GetBytes(sTranStr)
 
         iRet = fatLd.C_DisplayText(DispMsg)
 
