@@ -104,7 +104,7 @@ Public Class CTCPClient2
 
     Public Sub New(ByVal sServIP As String, ByVal sServPort As String)
 
-        Dim bIsTimeOut As Boolean
+        Dim bConnectEnded As Boolean
 
         'check the input aggs
         If (sServIP.Length <= 0 Or sServPort.Length <= 0) Then
@@ -125,10 +125,10 @@ Public Class CTCPClient2
             m_tcpClient.BeginConnect(sServIP, CInt(sServPort), New AsyncCallback(AddressOf CallBackMethod), m_tcpClient)
             ' True means the callback ran, on success or failure, so m_bConnectSuccess decides.
             ' False means 3000 ms passed.
-            bIsTimeOut = m_TimeoutObj.WaitOne(3000, False)
+            bConnectEnded = m_TimeoutObj.WaitOne(3000, False)
 
 
-            If (bIsTimeOut) Then
+            If (bConnectEnded) Then
 
                 If Not m_bConnectSuccess Then
                     m_tcpClient.Close()

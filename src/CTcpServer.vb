@@ -68,7 +68,7 @@ Public Class CTCPServer
 	End Sub
 
 	Public Sub ThrListener()
-		Dim sendBytes(1024) As [Byte]
+		Dim receiveBytes(1024) As [Byte]
 		Dim numberOfBytesRead As Integer = 0
 		Dim client As TcpClient = Nothing
 
@@ -82,12 +82,12 @@ Public Class CTCPServer
 					Dim netStream As NetworkStream = client.GetStream()
 
 					m_sData = Nothing
-					numberOfBytesRead = netStream.Read(sendBytes, 0, sendBytes.Length)
+					numberOfBytesRead = netStream.Read(receiveBytes, 0, receiveBytes.Length)
 
 					While numberOfBytesRead <> 0
 						m_Reading = True
-						m_sData = m_sData + Encoding.ASCII.GetString(sendBytes, 0, numberOfBytesRead)
-						numberOfBytesRead = netStream.Read(sendBytes, 0, sendBytes.Length)
+						m_sData = m_sData + Encoding.ASCII.GetString(receiveBytes, 0, numberOfBytesRead)
+						numberOfBytesRead = netStream.Read(receiveBytes, 0, receiveBytes.Length)
 					End While
 				Catch ex As IO.IOException
 					' A reset or failed read ends this connection only; the server goes on listening.

@@ -193,7 +193,7 @@ Public Class MainFrm
         Cursor.Current = Cursors.WaitCursor
 
 
-        SetDlg.InitialTestTcP()
+        SetDlg.InitialTestTCP()
         SetDlg.ShowDialog()
 
 

@@ -226,32 +226,32 @@ Public Class SendAsciiCodeFrm
     ''' </summary>
     Public Sub UpdateBtnCodesText(ByVal sNumSystem As String)
         Dim idx As Integer = 0
-        Dim iXBtnTitle(15) As String
-        Dim iYBtnTitle(15) As String
-        Dim iBtnCodesTitle(255) As String
+        Dim sXBtnTitle(15) As String
+        Dim sYBtnTitle(15) As String
+        Dim sBtnCodesTitle(255) As String
 
         idx = 0
         Select Case sNumSystem
             Case "Decimal"
                 For idx = 0 To 15
-                    iYBtnTitle(idx) = idx
+                    sYBtnTitle(idx) = idx
                 Next
                 For idx = 0 To 15
                     ' The column header shows the first code in that column; column 3 shows 48.
-                    iXBtnTitle(idx) = idx * 16
+                    sXBtnTitle(idx) = idx * 16
                 Next
 
                 For idx = 0 To 255
-                    iBtnCodesTitle(idx) = Str(idx)
+                    sBtnCodesTitle(idx) = Str(idx)
                 Next
             Case "Hexadecimal"
                 For idx = 0 To 15
-                    iXBtnTitle(idx) = Hex(idx)
-                    iYBtnTitle(idx) = Hex(idx)
+                    sXBtnTitle(idx) = Hex(idx)
+                    sYBtnTitle(idx) = Hex(idx)
                 Next
 
                 For idx = 0 To 255
-                    iBtnCodesTitle(idx) = Hex(idx)
+                    sBtnCodesTitle(idx) = Hex(idx)
                 Next
             Case Else
                 Exit Sub
@@ -259,16 +259,16 @@ Public Class SendAsciiCodeFrm
 
         For idx = 0 To 15
             If Not labX(idx) Is Nothing Then
-                labX(idx).Text = iXBtnTitle(idx)
+                labX(idx).Text = sXBtnTitle(idx)
             End If
             If Not labY(idx) Is Nothing Then
-                labY(idx).Text = iYBtnTitle(idx)
+                labY(idx).Text = sYBtnTitle(idx)
             End If
         Next
 
         For idx = 0 To 255
             If Not btnCodes(idx) Is Nothing Then
-                btnCodes(idx).Text = iBtnCodesTitle(idx)
+                btnCodes(idx).Text = sBtnCodesTitle(idx)
             End If
         Next
 

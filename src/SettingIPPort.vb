@@ -87,7 +87,7 @@ Public Class SettingIPPort
         gpPort.Enabled = False
     End Sub
 
-    Public Sub InitialTestTcP()
+    Public Sub InitialTestTCP()
         Me.Text = "Test TCP Connection"
 
         gpPort.Enabled = True

@@ -49,7 +49,7 @@ Public Class CFAT810_SB
         Dim MsgIn(0) As Byte
         Dim MsgOut As String
         Dim MsgOut_b() As Byte
-        Dim nBytes As Integer = 0
+        Dim nResult As Integer = 0
 
         ' Frame is STX, "B/", pattern, ETX; pattern "12" gives six bytes.
         MsgOut = Chr(TCP_STX) & "B/" & sPatt & Chr(TCP_ETX)
@@ -58,15 +58,15 @@ Public Class CFAT810_SB
             MsgOut_b = System.Text.Encoding.ASCII.GetBytes(MsgOut)
             TcpClient = New CTcpClient(m_DestIP, CInt(m_DestPort))
 
-            nBytes = TcpClient.SendData(MsgOut_b, MsgIn)
+            nResult = TcpClient.SendData(MsgOut_b, MsgIn)
 
             TcpClient.TcpClientClose()
         Catch ex As Exception
             ' Every failure, including a bad port or a failed connection, returns -3.
-            nBytes = EM_ERR_COMMAND_EXECUTION_FAILED
+            nResult = EM_ERR_COMMAND_EXECUTION_FAILED
         End Try
 
-        Return nBytes
+        Return nResult
     End Function
 
 End Class
