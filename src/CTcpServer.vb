@@ -133,8 +133,9 @@ Public Class CTCPServer
 	End Function
 
 	Public Function ServerStop() As Integer
-		m_servListener.Stop()
+		' Aborted while it waits in AcceptTcpClient: under Mono, aborting the thread as Stop ends it can end the program.
 		m_ListenThread.Abort()
+		m_servListener.Stop()
 		' ServerStart starts a new listener and thread only where these are Nothing.
 		m_servListener = Nothing
 		m_ListenThread = Nothing
